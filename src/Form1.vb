@@ -42,6 +42,7 @@ Public Class Form1
 
   Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 
+    If g IsNot Nothing Then g.Dispose()
     g = Me.CreateGraphics
 
     w = fun_w()
@@ -354,7 +355,8 @@ Public Class Form1
     'Convert Input as Number
     Try
       ' Cancel or empty input makes CInt throw, landing in the catch. A number outside 0–5 matches
-      ' no digit and fails on the array index, also ending in the catch.
+      ' no digit and fails on the array index, also ending in the catch; so does an 11th sample of one
+      ' digit, whose count the catch takes back to 10.
       asNumber = CInt(input)
       'Variables
       Dim sum = 0
@@ -383,7 +385,8 @@ Public Class Form1
       ' Save
       matrixNET(asNumber, iloscWzorow(asNumber)) = sum
     Catch ex As Exception
-      ' Not a number
+      ' Not a number, or no slot left for the digit
+      If asNumber >= 0 AndAlso asNumber < iloscWzorow.Length AndAlso iloscWzorow(asNumber) > 10 Then iloscWzorow(asNumber) = 10
       MsgBox("To nie jest liczba!")
     End Try
 

@@ -80,6 +80,12 @@ Public Class Form1Tests
     Assert.Equal({NotFound}, Press("Button2"))
     Assert.Empty(Press("Button1", "2"))
     Assert.Equal({Found(2)}, Press("Button2"))
+    ' Digit 2 now fills slots 1 and 2 of its 10; an 11th sample is refused and Liczba still works.
+    For n = 3 To 10
+      Assert.Empty(Press("Button1", "2"))
+    Next
+    Assert.Equal({"To nie jest liczba!"}, Press("Button1", "2"))
+    Assert.Equal({Found(2)}, Press("Button2"))
   End Sub
 
   <Fact>
