@@ -283,7 +283,7 @@ Public Class Form1
         Panel1.Controls.Add(MatrixPanel(i, j))
 
         AddHandler MatrixPanel(i, j).Click, AddressOf MatrixPanel_Click
-        AddHandler MatrixPanel(i, j).MouseDoubleClick, AddressOf MatrixPanel_DoulbeClick
+        AddHandler MatrixPanel(i, j).MouseDoubleClick, AddressOf MatrixPanel_DoubleClick
 
       Next
     Next
@@ -334,7 +334,7 @@ Public Class Form1
     End If
 
   End Sub
-  Private Sub MatrixPanel_DoulbeClick(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub MatrixPanel_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
     ' On DoubleClick reset all squares
     Dim i As Byte = 0
     Dim j As Byte
