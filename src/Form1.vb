@@ -47,7 +47,6 @@ Public Class Form1
 
     w = fun_w()
     h = fun_h()
-    Dim ua, ub As Integer
 
   End Sub
 
