@@ -394,7 +394,7 @@ Public Class Form1
 
   Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
     Dim suma = 0
-    Dim zega = -1
+    Dim znalezionaLiczba = -1
     For i = 0 To 3
       For j = 0 To 5
         If MatrixPanel(i, j).BackColor = Color.Red Then
@@ -407,18 +407,18 @@ Public Class Form1
     For i = 0 To iloscWzorow.Length - 1
       ' An empty grid scores 0 and is reported as unknown unless a sample with score 0 was stored.
       If iloscWzorow(i) > 0 Then
-        ' Digits are checked in ascending order and a later match overwrites zega, so on equal
-        ' scores the highest digit wins.
+        ' Digits are checked in ascending order and a later match overwrites znalezionaLiczba, so on
+        ' equal scores the highest digit wins.
         For j = 1 To iloscWzorow(i)
-          If matrixNET(i, j) = suma Then zega = i
+          If matrixNET(i, j) = suma Then znalezionaLiczba = i
         Next
       End If
     Next
 
     ' Prints Results
-    If zega <> -1 Then
+    If znalezionaLiczba <> -1 Then
       MsgBox("Acracadabra!" & vbNewLine & _
-             "Zapewne to liczba: " & zega)
+             "Zapewne to liczba: " & znalezionaLiczba)
     Else
       MsgBox("Niestety, nie znalazlem liczby :(")
     End If
